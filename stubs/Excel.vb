@@ -24,7 +24,7 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Workbooks
-        Public Function Add(Optional ByVal Template As Object = Nothing) As Workbook
+        Public Function Add() As Workbook
             Return New Workbook
         End Function
     End Class
@@ -39,7 +39,7 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        Public Sub Close(Optional ByVal SaveChanges As Object = Nothing)
+        Public Sub Close()
         End Sub
     End Class
 
