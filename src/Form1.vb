@@ -25,56 +25,56 @@ Public Class Form1
         xlwbook = xlapp.Workbooks.Add
         xlsheet = xlwbook.Worksheets(1)
 
-        xlsheet.Cells(1, 1).Value = "Computer Name"
-        xlsheet.Cells(1, 2).Value = "OS"
-        xlsheet.Cells(1, 3).Value = "Service Pack"
-        xlsheet.Cells(1, 4).Value = "CPU"
-        xlsheet.Cells(1, 5).Value = "RAM"
-        xlsheet.Cells(1, 6).Value = "Local Disks"
-        xlsheet.Cells(1, 7).Value = "NIC"
-        xlsheet.Cells(1, 8).Value = "Display"
-        xlsheet.Cells(1, 9).Value = "Sound"
-        xlsheet.Cells(1, 10).Value = "Printer"
-
-
-        For i = 1 To LstVRI.Items.Count
-            If LstVRI.Items(i - 1).Checked = True Then
-                ' Data starts at row 2 and unchecked items are subtracted, so checked rows stay
-                ' contiguous. If items 1 and 3 are checked and item 2 is not, they land in rows 2
-                ' and 3.
-                xlsheet.Cells(i + 1 - SkipCount, 1).Value = LstVRI.Items(i - 1).Text.ToString
-                ' A failed row has only one subitem, so the nine-column loop below would go out of
-                ' range on it.
-                If LstVRI.Items(i - 1).SubItems(1).Text.ToString = "Failed to Connect" Then
-                    xlsheet.Cells(i + 1 - SkipCount, 2).Value = "Failed to Connect"
-                Else
-                    ' Subitems 1 to 9 go to sheet columns 2 to 10, in the same order as the
-                    ' headers above.
-                    For j = 1 To 9
-                        xlsheet.Cells(i + 1 - SkipCount, j + 1).Value = LstVRI.Items(i - 1).SubItems(j).Text.ToString
-                    Next
-                End If
-            Else
-                SkipCount = SkipCount + 1
-            End If
-        Next i
-
-
-        xlsheet.Cells.EntireColumn.AutoFit()
-
         Try
+            xlsheet.Cells(1, 1).Value = "Computer Name"
+            xlsheet.Cells(1, 2).Value = "OS"
+            xlsheet.Cells(1, 3).Value = "Service Pack"
+            xlsheet.Cells(1, 4).Value = "CPU"
+            xlsheet.Cells(1, 5).Value = "RAM"
+            xlsheet.Cells(1, 6).Value = "Local Disks"
+            xlsheet.Cells(1, 7).Value = "NIC"
+            xlsheet.Cells(1, 8).Value = "Display"
+            xlsheet.Cells(1, 9).Value = "Sound"
+            xlsheet.Cells(1, 10).Value = "Printer"
+
+
+            For i = 1 To LstVRI.Items.Count
+                If LstVRI.Items(i - 1).Checked = True Then
+                    ' Data starts at row 2 and unchecked items are subtracted, so checked rows stay
+                    ' contiguous. If items 1 and 3 are checked and item 2 is not, they land in rows 2
+                    ' and 3.
+                    xlsheet.Cells(i + 1 - SkipCount, 1).Value = LstVRI.Items(i - 1).Text.ToString
+                    ' A failed row has only one subitem, so the nine-column loop below would go out of
+                    ' range on it.
+                    If LstVRI.Items(i - 1).SubItems(1).Text.ToString = "Failed to Connect" Then
+                        xlsheet.Cells(i + 1 - SkipCount, 2).Value = "Failed to Connect"
+                    Else
+                        ' Subitems 1 to 9 go to sheet columns 2 to 10, in the same order as the
+                        ' headers above.
+                        For j = 1 To 9
+                            xlsheet.Cells(i + 1 - SkipCount, j + 1).Value = LstVRI.Items(i - 1).SubItems(j).Text.ToString
+                        Next
+                    End If
+                Else
+                    SkipCount = SkipCount + 1
+                End If
+            Next i
+
+
+            xlsheet.Cells.EntireColumn.AutoFit()
+
             FD_sysinfo.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
-            FD_sysinfo.ShowDialog()
             ' With alerts off, SaveAs replaces an existing file without Excel asking first.
             xlapp.DisplayAlerts = False
-            xlsheet.SaveAs(FD_sysinfo.FileName)  'save as file here
+            If FD_sysinfo.ShowDialog() = DialogResult.OK Then xlsheet.SaveAs(FD_sysinfo.FileName)  'save as file here
             xlwbook.Close()
             xlapp.Application.Quit()
 
             xlsheet = Nothing
             xlwbook = Nothing
             xlapp = Nothing
-        Catch
+        Catch ex As Exception
+            MsgBox("The workbook was not saved: " & ex.Message, MsgBoxStyle.Critical, "Export to Excel")
             xlwbook.Close()
             xlapp.Application.Quit()
 
@@ -82,6 +82,9 @@ Public Class Form1
             xlwbook = Nothing
             xlapp = Nothing
         End Try
+        ' Collecting frees the COM objects that are no longer referenced, so Excel can exit.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
     End Sub
 
 #End Region
