@@ -1,7 +1,3 @@
-Option Strict On
-Option Explicit On
-
-
 Namespace My
 
     ' The application framework's start: Form1 is the main form, and the program ends when it
