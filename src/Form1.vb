@@ -97,15 +97,15 @@ Public Class Form1
     ''' sound, printers), which the export relies on.
     ''' </summary>
     Sub remotesysinfo(ByVal WhatPC As String)
-        Dim strcomputer As WbemScripting.SWbemServices
-        Dim objwmiservices As WbemScripting.SWbemObjectSet
+        Dim objwmiservice As WbemScripting.SWbemServices
+        Dim colitems As WbemScripting.SWbemObjectSet
         Dim obj As WbemScripting.SWbemObject
         Dim i As Integer
-        Dim derp As System.Windows.Forms.ListViewItem
+        Dim computeritem As System.Windows.Forms.ListViewItem
         Dim arrcomputers() As Object
         Dim arrorders()() As String
         Dim WMIWork As Object
-        Dim Strcapitalize As String
+        Dim strcomputer As String
         arrcomputers = WhatPC.Split(New Char() {","c})
         Dim arrTypes() As String = {"Win32_OperatingSystem", "Win32_Processor", "Win32_ComputerSystem", "Win32_LogicalDisk", "Win32_NetworkAdapter", "Win32_VideoController", "Win32_SoundDevice", "Win32_Printer"}
         arrorders = {New String() {"Caption", "CSDVersion"}, New String() {"Caption"}, New String() {"TotalPhysicalMemory"}, New String() {"Caption", "Size", "FreeSpace"}, New String() {"Name", "AdapterType", "MACAddress"}, New String() {"Caption", "AdapterRAM", "VideoModeDescription"}}
@@ -120,43 +120,43 @@ Public Class Form1
             Prog_ListComputer.Step = CType((100 / arrcomputers.Length), Integer)
         End If
         Update()
-        For Each Strcapitalize In arrcomputers
-            derp = LstVRI.Items.Add(Strcapitalize, 0)
+        For Each strcomputer In arrcomputers
+            computeritem = LstVRI.Items.Add(strcomputer, 0)
             Try
                 '##### Connects to computer
-                strcomputer = CType(GetObject("winmgmts:\\" & Strcapitalize.Trim, Nothing), WbemScripting.SWbemServices)
+                objwmiservice = CType(GetObject("winmgmts:\\" & strcomputer.Trim, Nothing), WbemScripting.SWbemServices)
             Catch
-                derp.SubItems.Add("Failed to Connect")
+                computeritem.SubItems.Add("Failed to Connect")
                 ' Skips the remaining queries and the progress step. The row keeps only the name
                 ' and "Failed to Connect", which is the shape the export checks for.
-                GoTo x
+                GoTo NextComputer
             End Try
 
             For i = 0 To 7
-                objwmiservices = CType(strcomputer.InstancesOf(arrTypes(i), 16, Nothing), WbemScripting.SWbemObjectSet)
+                colitems = CType(objwmiservice.InstancesOf(arrTypes(i), 16, Nothing), WbemScripting.SWbemObjectSet)
                 ' Reset for each WMI class so the empty check below starts a new comma list.
                 WMIWork = ""
                 If arrTypes(i) = "Win32_OperatingSystem" Then
-                    For Each obj In objwmiservices
+                    For Each obj In colitems
                         ' Each operating-system instance adds two subitems, the OS name and the
                         ' service pack.
-                        derp.SubItems.Add(obj.Properties_.Item("Caption").Value.ToString)
-                        derp.SubItems.Add(CStr(obj.Properties_.Item("CSDVersion").Value))
+                        computeritem.SubItems.Add(obj.Properties_.Item("Caption").Value.ToString)
+                        computeritem.SubItems.Add(CStr(obj.Properties_.Item("CSDVersion").Value))
                     Next
                 End If
 
                 If arrTypes(i) = "Win32_Processor" Then
-                    For Each obj In objwmiservices
+                    For Each obj In colitems
                         If WMIWork <> "" Then
                             WMIWork = WMIWork & ", " & obj.Properties_.Item("Name").Value.ToString.Trim
                         Else
                             WMIWork = obj.Properties_.Item("Name").Value.ToString.Trim
                         End If
                     Next
-                    derp.SubItems.Add(WMIWork)
+                    computeritem.SubItems.Add(WMIWork)
                 End If
                 If arrTypes(i) = "Win32_ComputerSystem" Then
-                    For Each obj In objwmiservices
+                    For Each obj In colitems
                         WMIWork = obj.Properties_.Item("TotalPhysicalMemory").Value.ToString
                         ' Bytes become MB, and values of 1000 MB or more become GB. For example,
                         ' 8589934592 bytes is 8192 MB, shown as "8GB", and 536870912 bytes is
@@ -170,10 +170,10 @@ Public Class Form1
                             End If
                         End If
                     Next
-                    derp.SubItems.Add(WMIWork)
+                    computeritem.SubItems.Add(WMIWork)
                 End If
                 If arrTypes(i) = "Win32_LogicalDisk" Then
-                    For Each obj In objwmiservices
+                    For Each obj In colitems
                         If WMIWork <> "" Then
                             Dim DiskSize, DiskFree As Object
                             DiskSize = CStr(obj.Properties_.Item("Size").Value)
@@ -244,10 +244,10 @@ Public Class Form1
                             End If
                         End If
                     Next
-                    derp.SubItems.Add(WMIWork)
+                    computeritem.SubItems.Add(WMIWork)
                 End If
                 If arrTypes(i) = "Win32_NetworkAdapter" Then
-                    For Each obj In objwmiservices
+                    For Each obj In colitems
                         Try
                             ' Adapters with an empty NetConnectionID are left out. If reading the
                             ' property throws, the catch swallows it and the adapter is listed
@@ -264,37 +264,37 @@ Public Class Form1
                             WMIWork = obj.Properties_.Item("Name").Value.ToString.Trim & " (" & obj.Properties_.Item("MACAddress").Value.ToString.Trim & ")"
                         End If
                     Next
-                    derp.SubItems.Add(WMIWork)
+                    computeritem.SubItems.Add(WMIWork)
                 End If
                 If arrTypes(i) = "Win32_VideoController" Then
-                    For Each obj In objwmiservices
+                    For Each obj In colitems
                         If WMIWork <> "" Then
                             WMIWork = WMIWork & ", " & obj.Properties_.Item("Caption").Value.ToString
                         Else
                             WMIWork = obj.Properties_.Item("Caption").Value.ToString
                         End If
                     Next
-                    derp.SubItems.Add(WMIWork)
+                    computeritem.SubItems.Add(WMIWork)
                 End If
                 If arrTypes(i) = "Win32_SoundDevice" Then
-                    For Each obj In objwmiservices
+                    For Each obj In colitems
                         If WMIWork <> "" Then
                             WMIWork = WMIWork & ", " & obj.Properties_.Item("Caption").Value.ToString
                         Else
                             WMIWork = obj.Properties_.Item("Caption").Value.ToString
                         End If
                     Next
-                    derp.SubItems.Add(WMIWork)
+                    computeritem.SubItems.Add(WMIWork)
                 End If
                 If arrTypes(i) = "Win32_Printer" Then
-                    For Each obj In objwmiservices
+                    For Each obj In colitems
                         If WMIWork <> "" Then
                             WMIWork = WMIWork & ", " & obj.Properties_.Item("Caption").Value.ToString
                         Else
                             WMIWork = obj.Properties_.Item("Caption").Value.ToString
                         End If
                     Next
-                    derp.SubItems.Add(WMIWork)
+                    computeritem.SubItems.Add(WMIWork)
                 End If
             Next
             ' The loop runs on the UI thread, so the form is repainted after each computer to show
@@ -302,7 +302,7 @@ Public Class Form1
             Update()
             LstVRI.Update()
             Prog_ListComputer.PerformStep()
-x:
+NextComputer:
         Next
         Update()
         ' Export becomes available only after a query has run.
