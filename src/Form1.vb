@@ -43,16 +43,16 @@ Public Class Form1
                     ' Data starts at row 2 and unchecked items are subtracted, so checked rows stay
                     ' contiguous. If items 1 and 3 are checked and item 2 is not, they land in rows 2
                     ' and 3.
-                    xlsheet.Cells(i + 1 - SkipCount, 1).Value = LstVRI.Items(i - 1).Text.ToString
+                    xlsheet.Cells(i + 1 - SkipCount, 1).Value = LstVRI.Items(i - 1).Text
                     ' A failed row has only one subitem, so the nine-column loop below would go out of
                     ' range on it.
-                    If LstVRI.Items(i - 1).SubItems(1).Text.ToString = "Failed to Connect" Then
+                    If LstVRI.Items(i - 1).SubItems(1).Text = "Failed to Connect" Then
                         xlsheet.Cells(i + 1 - SkipCount, 2).Value = "Failed to Connect"
                     Else
                         ' Subitems 1 to 9 go to sheet columns 2 to 10, in the same order as the
                         ' headers above.
                         For j = 1 To 9
-                            xlsheet.Cells(i + 1 - SkipCount, j + 1).Value = LstVRI.Items(i - 1).SubItems(j).Text.ToString
+                            xlsheet.Cells(i + 1 - SkipCount, j + 1).Value = LstVRI.Items(i - 1).SubItems(j).Text
                         Next
                     End If
                 Else
@@ -124,7 +124,7 @@ Public Class Form1
             computeritem = LstVRI.Items.Add(strcomputer, 0)
             Try
                 '##### Connects to computer
-                objwmiservice = CType(GetObject("winmgmts:\\" & strcomputer.Trim, Nothing), WbemScripting.SWbemServices)
+                objwmiservice = GetObject("winmgmts:\\" & strcomputer.Trim)
             Catch
                 computeritem.SubItems.Add("Failed to Connect")
                 ' Skips the remaining queries and the progress step. The row keeps only the name
@@ -133,7 +133,7 @@ Public Class Form1
             End Try
 
             For i = 0 To 7
-                colitems = CType(objwmiservice.InstancesOf(arrTypes(i), 16, Nothing), WbemScripting.SWbemObjectSet)
+                colitems = objwmiservice.InstancesOf(arrTypes(i))
                 ' Reset for each WMI class so the empty check below starts a new comma list.
                 WMIWork = ""
                 If arrTypes(i) = "Win32_OperatingSystem" Then

@@ -25,7 +25,7 @@ Namespace WbemScripting
         End Sub
 
         ''' <summary>The computer's instances of the class, in file order.</summary>
-        Public Function InstancesOf(ByVal strClass As String, ByVal iFlags As Integer, ByVal objWbemNamedValueSet As Object) As SWbemObjectSet
+        Public Function InstancesOf(ByVal strClass As String) As SWbemObjectSet
             Return New SWbemObjectSet(From Instance In Instances
                                       Where String.Equals(Instance.Key, strClass, StringComparison.OrdinalIgnoreCase)
                                       Select Instance.Value)

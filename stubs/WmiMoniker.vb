@@ -5,7 +5,7 @@ Imports System.IO
 
 Public Module WmiMoniker
 
-    Public Function GetObject(ByVal PathName As String, ByVal [Class] As String) As Object
+    Public Function GetObject(ByVal PathName As String) As Object
         Const Moniker As String = "winmgmts:\\"
         If PathName Is Nothing OrElse Not PathName.StartsWith(Moniker, StringComparison.OrdinalIgnoreCase) Then
             Throw New ArgumentException("Only the WMI moniker can be bound here: " & PathName, NameOf(PathName))
