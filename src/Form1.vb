@@ -103,12 +103,10 @@ Public Class Form1
         Dim i As Integer
         Dim computeritem As System.Windows.Forms.ListViewItem
         Dim arrcomputers() As Object
-        Dim arrorders()() As String
         Dim WMIWork As Object
         Dim strcomputer As String
         arrcomputers = WhatPC.Split(New Char() {","c})
         Dim arrTypes() As String = {"Win32_OperatingSystem", "Win32_Processor", "Win32_ComputerSystem", "Win32_LogicalDisk", "Win32_NetworkAdapter", "Win32_VideoController", "Win32_SoundDevice", "Win32_Printer"}
-        arrorders = {New String() {"Caption", "CSDVersion"}, New String() {"Caption"}, New String() {"TotalPhysicalMemory"}, New String() {"Caption", "Size", "FreeSpace"}, New String() {"Name", "AdapterType", "MACAddress"}, New String() {"Caption", "AdapterRAM", "VideoModeDescription"}}
         LstVRI.View = View.Details
 
         ComputerToolStripMenuItem1.Visible = True
